@@ -16,9 +16,9 @@ Public Class Form1
     Public aktives_menue_sender As Object ' Elemente als objekte speichern und bei key wieder abfragen
     Public aktives_menue_e As MouseEventArgs
     Public aktives_menue_key As KeyEventArgs
-    Public mLocation, newElement, ElementStyle, ElementStyleDetail, LabelZO, ObjZO, id, Gruppe, ablageText, GruppeRadioButton, InhaltComboBox As SortedList
+    Public mLocation, newElement, ElementStyle, ElementStyleDetail, LabelZO, ObjZO, id, Gruppe, ablageText, GruppeRadioButton, InhaltComboBox As New SortedList
     Public saveCode, saveHTML, nameSeiteHTML As String
-    Public ZO_style As SortedList
+    Public ZO_style As New SortedList
     Public arrayElemente() As String
     Public arrayStyle() As String
 

@@ -2,6 +2,38 @@ Public Class class_elemente
     Implements IDisposable
     Dim mF As Form1
     Dim posElement As Point
+    ''' <summary>
+    ''' Fills the "Elemente" box: per kind an item "&lt;Kind&gt;1" on Panel1, stacked over GB, and its
+    ''' hidden twin "&lt;Kind&gt;2" on the canvas. The item's name minus its last character picks the
+    ''' builder in class_newElement.
+    ''' </summary>
+    Public Sub New(ByVal mfi As Form1)
+        mF = mfi
+        posElement = New Point(mF.GB.Location.X + 5, mF.GB.Location.Y + 20)
+        For Each kind As String In New String() {"Button", "Label", "TextBox", "ComboBox", "PictureBox", "RadioButton", "CheckBox", "RichTextBox"}
+            Dim item1 As New Button
+            item1.Name = kind & "1"
+            item1.Text = kind
+            item1.Width = mF.GB.Width - 10
+            item1.Location = posElement
+            AddHandler item1.MouseDown, AddressOf myDownElement1
+            mF.SplitContainer1.Panel1.Controls.Add(item1)
+            item1.BringToFront()
+            mF.ObjZO.Add(item1.Name, item1)
+            mF.mLocation.Add(item1.Name, item1.Location)
+
+            Dim item2 As New Button
+            item2.Name = kind & "2"
+            item2.Text = kind
+            item2.Width = item1.Width
+            item2.Visible = False
+            AddHandler item2.MouseDown, AddressOf myDownElement2
+            mF.SplitContainer1.Panel2.Controls.Add(item2)
+            mF.ObjZO.Add(item2.Name, item2)
+
+            posElement = New Point(posElement.X, posElement.Y + 30)
+        Next
+    End Sub
     Private Sub myDownElement1(ByVal system As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If Form1.WebBrowser1.Visible = False Then
             Form1.timer_focus.Enabled = False
