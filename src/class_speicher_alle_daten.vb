@@ -82,7 +82,7 @@ Public Class class_speicher_alle_daten
 
                         ' ":" separates key from value, so colons inside values are stored as
                         ' ";;". Loading turns them back.
-                        tmp = tmp & eigenschaft & ":" & Form1.ObjZO(inhalt).ImageLocation.ToString.Replace(":", ";;") & "|"
+                        tmp = tmp & eigenschaft & ":" & (Form1.ObjZO(inhalt).ImageLocation & "").Replace(":", ";;") & "|"
 
                     ElseIf eigenschaft = "Gruppe" Then
 
