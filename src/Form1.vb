@@ -61,7 +61,8 @@ Public Class Form1
 
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        TextBox2.Text = "C:\wamp\www"
+        TextBox2.Text = Environ("WEBVERZEICHNIS")
+        If TextBox2.Text = "" Then TextBox2.Text = "C:\wamp\www"
         ' IsKeyLocked returns a Boolean, and Nothing compared to a Boolean is False, so this
         ' branch runs when NumLock is off.
         If Control.IsKeyLocked(Keys.NumLock) = Nothing Then
@@ -458,6 +459,8 @@ Public Class Form1
                 timer_focus.Enabled = False
 
 
+                ' "Werte übernehmen" reruns click_Event for aktives_menue_sender.
+                aktives_menue_sender = system
                 Using c As New class_panel_eigenschaften(system.Name)
                     c.beschreibePan()
                 End Using
@@ -733,6 +736,12 @@ Public Class Form1
         If InhaltComboBox.Contains(aktives_menue_sender.Name) Then
             InhaltComboBox.Remove(aktives_menue_sender.Name)
         End If
+        If Gruppe.Contains(aktives_menue_sender.Name) Then
+            Gruppe.Remove(aktives_menue_sender.Name)
+        End If
+        If ObjZO.Contains(aktives_menue_sender.Name) Then
+            ObjZO.Remove(aktives_menue_sender.Name)
+        End If
 
 
     End Sub
@@ -830,7 +839,9 @@ Public Class Form1
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        MsgBox("anzahl " & InhaltComboBox.Count.ToString)
+        Using c As New class_speicher_alle_daten
+            c.loeschen_Eintraege_Arbeitsflaeche()
+        End Using
 
 
     End Sub

@@ -41,6 +41,7 @@ Public Class class_ladeElemente
         Try
             Dim objTemp As New Button
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
+            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
             AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
             erzeigeElement(objTemp)
         Catch ex As Exception
@@ -51,6 +52,7 @@ Public Class class_ladeElemente
         Try
             Dim objTemp As New Label
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
+            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
             AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
             erzeigeElement(objTemp)
         Catch ex As Exception
@@ -63,6 +65,7 @@ Public Class class_ladeElemente
         Try
             Dim objTemp As New TextBox
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
+            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
             AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
             erzeigeElement(objTemp)
         Catch ex As Exception
@@ -73,6 +76,7 @@ Public Class class_ladeElemente
         Try
             Dim objTemp As New ComboBox
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
+            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
             AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
             erzeigeElement(objTemp)
         Catch ex As Exception
@@ -84,6 +88,7 @@ Public Class class_ladeElemente
             Dim objTemp As New RichTextBox
             objTemp.ScrollBars = RichTextBoxScrollBars.None
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
+            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
             AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
             erzeigeElement(objTemp)
         Catch ex As Exception
@@ -97,6 +102,7 @@ Public Class class_ladeElemente
 
             Dim objTemp As New RadioButton
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
+            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
             AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
             erzeigeElement(objTemp)
         Catch ex As Exception
@@ -110,6 +116,7 @@ Public Class class_ladeElemente
 
             Dim objTemp As New CheckBox
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
+            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
             AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
             erzeigeElement(objTemp)
         Catch ex As Exception
@@ -167,7 +174,7 @@ Public Class class_ladeElemente
                     CallByName(objI, "Font", CallType.Set, fount)
 
 
-                ElseIf property_element = "TextAlign" And nameVollst.IndexOf("RichTextBox") > -1 Then
+                ElseIf property_element = "TextAlign" And (nameVollst.IndexOf("RichTextBox") > -1 Or nameVollst.IndexOf("ComboBox") > -1) Then
 
 
                 ElseIf property_element = "Text" And nameVollst.IndexOf("ComboBox") > -1 Then
@@ -258,6 +265,7 @@ Public Class class_ladeElemente
 
             ablage.Name = name
             AddHandler ablage.MouseDown, AddressOf ContextMenue
+            AddHandler ablage.MouseClick, AddressOf myClickNewButton
             AddHandler ablage.KeyDown, AddressOf myKeyDownNewButton
 
             Form1.SplitContainer1.Panel2.Controls.Add(ablage)

@@ -89,6 +89,7 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newButton.MouseDown, AddressOf ContextMenue
+        AddHandler newButton.MouseClick, AddressOf myClickNewButton
         AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
@@ -161,6 +162,7 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newButton.MouseDown, AddressOf ContextMenue
+        AddHandler newButton.MouseClick, AddressOf myClickNewButton
         AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
@@ -230,6 +232,7 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newButton.MouseDown, AddressOf ContextMenue
+        AddHandler newButton.MouseClick, AddressOf myClickNewButton
         AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
@@ -296,6 +299,7 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newButton.MouseDown, AddressOf ContextMenue
+        AddHandler newButton.MouseClick, AddressOf myClickNewButton
         AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
@@ -349,6 +353,7 @@ Public Class class_newElement : Implements IDisposable
         sl.Add("Image", "")
 
         AddHandler newButton.MouseDown, AddressOf ContextMenue
+        AddHandler newButton.MouseClick, AddressOf myClickNewButton
         AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
@@ -420,6 +425,7 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newButton.MouseDown, AddressOf ContextMenue
+        AddHandler newButton.MouseClick, AddressOf myClickNewButton
         AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
@@ -491,6 +497,7 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newButton.MouseDown, AddressOf ContextMenue
+        AddHandler newButton.MouseClick, AddressOf myClickNewButton
         AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
@@ -564,6 +571,7 @@ Public Class class_newElement : Implements IDisposable
 
         AddHandler newButton.MouseMove, AddressOf MouseMove
         AddHandler newButton.MouseDown, AddressOf ContextMenue
+        AddHandler newButton.MouseClick, AddressOf myClickNewButton
         AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
