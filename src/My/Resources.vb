@@ -1,8 +1,9 @@
+' A stand-in: the picture ixriro is missing from the project, so My\ixriro.png is a blank
+' placeholder image.
 Namespace My.Resources
 
     ''' <summary>
-    ''' The project's resources: ixriro, the placeholder picture a PictureBox shows until a picture
-    ''' is chosen, embedded from My\ixriro.png.
+    ''' The project's resources: ixriro, the picture a PictureBox shows until a picture is chosen.
     ''' </summary>
     Friend Module Resources
         Friend ReadOnly Property ixriro() As Bitmap
