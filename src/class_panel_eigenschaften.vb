@@ -766,7 +766,7 @@ Public Class class_panel_eigenschaften
                         NeueElementStyle.Add("X", Form1.ObjZO(Me.nameElementVollst).location.X)
                         NeueElementStyle.Add("Y", Form1.ObjZO(Me.nameElementVollst).location.Y)
                     ElseIf aktproperty = "Image" Then
-                        NeueElementStyle.Add(aktproperty, Form1.aktObj.ImageLocation)
+                        NeueElementStyle.Add(aktproperty, Form1.aktObj.ImageLocation & "")
                     ElseIf aktproperty = "Gruppe" Then
                         ' Gruppe is stored but not set on the element, unlike the generic branch
                         ' below.

@@ -304,6 +304,8 @@ Public Class Tests
         Next
         Klick(Knopf("Werte übernehmen und Eingabe schliessen"))
         Dim ohne = Setze("PictureBox", 100, 10), mit = Setze("PictureBox", 200, 10)
+        Menue(mit, Form1.ÄndernToolStripMenuItem)
+        Klick(Knopf("Werte übernehmen und Eingabe schliessen"))
         Dim pfad = Bild(mit)
         Pruefe(mit.Size = New Size(40, 30), "the picture sizes its box")
         Klick(Form1.Button1)
