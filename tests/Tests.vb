@@ -274,6 +274,9 @@ Public Class Tests
         Form1.ColorDialog1.Color = Color.Blue
         Klick(Knopf("BackColor"))
         Form1.pannelEingabe.Controls.OfType(Of CheckBox).First().Checked = False
+        Form1.ElementStyle(element.Name)("FontSize") = 20
+        Klick(Knopf("Text ändern"))
+        Pruefe(element.Font.Size = 20 And Feld("FontSize").Text = "20", "the font dialog opens with the stored font and sets it")
         Pruefe(element.BackColor.ToArgb = Color.Blue.ToArgb And Not element.Checked, "colour and check state reach the element")
         Klick(Knopf("Werte übernehmen und Eingabe schliessen"))
         Pruefe(Form1.ElementStyle(element.Name)("BackColor") = Color.Blue.ToArgb And Form1.ElementStyle(element.Name)("Checked") = False And Not element.Checked, "and are stored")
@@ -307,7 +310,7 @@ Public Class Tests
         Menue(mit, Form1.ÄndernToolStripMenuItem)
         Klick(Knopf("Werte übernehmen und Eingabe schliessen"))
         Dim pfad = Bild(mit)
-        Pruefe(mit.Size = New Size(40, 30), "the picture sizes its box")
+        Pruefe(mit.Size = New Size(40, 30) And CType(mit, PictureBox).Image.Size = New Size(40, 30), "the picture shows and sizes its box")
         Klick(Form1.Button1)
         Pruefe(Not Meldungen.Any(Function(m) m.Contains("Object reference")), "saved with and without picture")
         Klick(Form1.Button4)
@@ -316,6 +319,6 @@ Public Class Tests
         Dim geladen As ComboBox = Form1.ObjZO(combo.Name)
         Pruefe(geladen IsNot Nothing AndAlso geladen.Items.Cast(Of String).SequenceEqual({"blau", "rot"}) And geladen.Location = combo.Location, "the combo box with its entries")
         Pruefe(CType(Form1.ObjZO(ohne.Name), PictureBox).Image IsNot Nothing And CType(Form1.ObjZO(ohne.Name), PictureBox).ImageLocation = "", "no picture: the placeholder")
-        Pruefe(CType(Form1.ObjZO(mit.Name), PictureBox).ImageLocation = pfad And Form1.ObjZO(mit.Name).Size = New Size(40, 30), "its picture")
+        Pruefe(CType(Form1.ObjZO(mit.Name), PictureBox).ImageLocation = pfad And CType(Form1.ObjZO(mit.Name), PictureBox).Image.Size = New Size(40, 30) And Form1.ObjZO(mit.Name).Size = New Size(40, 30), "its picture")
     End Sub
 End Class
