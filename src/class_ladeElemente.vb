@@ -291,7 +291,7 @@ Public Class class_ladeElemente
 #End Region
 
     Sub myClickNewButton(ByVal system As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        Form1.click_Event(system, e) 'New Events Special Method
+        If e.Button = MouseButtons.Left Then Form1.click_Event(system, e) 'New Events Special Method
 
     End Sub
     Public Sub myKeyDownNewButton(ByVal system As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)

@@ -599,7 +599,7 @@ Public Class class_newElement : Implements IDisposable
     End Sub
 
     Public Sub myClickNewButton(ByVal system As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        Form1.click_Event(system, e)
+        If e.Button = MouseButtons.Left Then Form1.click_Event(system, e)
 
     End Sub
 

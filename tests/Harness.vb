@@ -56,6 +56,7 @@ Module Harness
     ''' <summary>Right click on the element, then the menu entry.</summary>
     Public Sub Menue(ByVal element As Control, ByVal eintrag As ToolStripMenuItem)
         Ereignis(element, "MouseDown", Maus(MouseButtons.Right, 2, 2))
+        Ereignis(element, "MouseClick", Maus(MouseButtons.Right, 2, 2))
         eintrag.PerformClick()
         Form1.ContextMenuStrip1.Hide()
         Application.DoEvents()

@@ -77,12 +77,17 @@ Public Class Tests
     End Sub
 
     Public Shared Sub Release()
-        Dim element = Setze("Button", 10, 10)
+        Dim element = Setze("Label", 10, 10)
         Menue(element, Form1.VerschiebenPerMouseToolStripMenuItem)
         Pruefe(element.BackColor = Color.Turquoise, "held")
         Menue(element, Form1.HierPlatzierenToolStripMenuItem)
         Pruefe(element.BackColor.ToArgb = Color.Red.ToArgb And Form1.LabelZO(element.Name).BackColor = Color.White, "its colours are back")
         Pruefe(Form1.aktion = "" And Not Form1.Gruppe.Contains(element.Name) And element.Location = New Point(10, 10), "released in place")
+        Ereignis(element, "MouseDown", Maus(MouseButtons.Right, 2, 2))
+        Ereignis(element, "MouseClick", Maus(MouseButtons.Right, 2, 2))
+        Ereignis(Form1.SplitContainer1.Panel2, "MouseMove", Maus(MouseButtons.None, 300, 300))
+        Form1.HierPlatzierenToolStripMenuItem.PerformClick()
+        Pruefe(element.Location = New Point(10, 10), "a right click does not pick the element up on the way to the menu")
     End Sub
 
     Public Shared Sub DeleteElement()
@@ -226,6 +231,8 @@ Public Class Tests
         Pruefe(Not Form1.pannelEingabe.Visible And Form1.ElementStyle(element.Name)("Text") = "geklickt" And File.Exists(Datei("geklickt")), "the panel opened by clicks saves and closes")
         Waehle("geklickt")
         Klick(Form1.ListBox2)
+        Ereignis(Form1.ObjZO(element.Name), "MouseClick", Maus(MouseButtons.Right, 2, 2))
+        Pruefe(Form1.ObjZO(element.Name).BackColor <> Color.Turquoise, "a right click is no click")
         klicke(Form1.ObjZO(element.Name))
         Pruefe(Form1.ObjZO(element.Name).BackColor = Color.Turquoise, "a loaded element takes clicks")
     End Sub
