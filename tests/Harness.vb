@@ -53,10 +53,14 @@ Module Harness
         Return Form1.ObjZO(kind & "_" & (Form1.elemCounter - 1))
     End Function
 
-    ''' <summary>Right click on the element, then the menu entry.</summary>
-    Public Sub Menue(ByVal element As Control, ByVal eintrag As ToolStripMenuItem)
+    Public Sub Rechtsklick(ByVal element As Control)
         Ereignis(element, "MouseDown", Maus(MouseButtons.Right, 2, 2))
         Ereignis(element, "MouseClick", Maus(MouseButtons.Right, 2, 2))
+    End Sub
+
+    ''' <summary>Right click on the element, then the menu entry.</summary>
+    Public Sub Menue(ByVal element As Control, ByVal eintrag As ToolStripMenuItem)
+        Rechtsklick(element)
         eintrag.PerformClick()
         Form1.ContextMenuStrip1.Hide()
         Application.DoEvents()
