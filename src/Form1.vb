@@ -794,9 +794,9 @@ Public Class Form1
     Private Sub LöschenToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LöschenToolStripMenuItem1.Click
 
         Dim listitem As String = (ListBox2.Items(ListBox2.SelectedIndex).ToString)
-        ' The project name is taken from the third space-separated word of the list entry. Its
-        ' file is "<name>.code" next to the executable.
-        Dim arrString() As String = listitem.Split(" ")
+        ' The project name is what follows the second space of the list entry. Its file is
+        ' "<name>.code" next to the executable.
+        Dim arrString() As String = listitem.Split(" ".ToCharArray, 3)
         ' If that project is the one open, the canvas is cleared too after confirmation.
         If TextBox1.Text = arrString(2) Then ' wenn element aus arbeitsfläche in sourceCode gespeichert
             Dim frage As Integer

@@ -40,7 +40,7 @@ Public Class class_save_read
 
 
     ''' <summary>
-    ''' Write errors are caught and discarded, so callers get no sign that a write failed.
+    ''' Write errors are passed on to the caller.
     ''' </summary>
     Private Shared Sub AddText(ByVal fs As FileStream, ByVal value As String)
         Try
@@ -51,7 +51,7 @@ Public Class class_save_read
             fs.Write(info, 0, info.Length)
             fs.Dispose()
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 

@@ -101,7 +101,7 @@ Public Class class_speicher_alle_daten
                     ElseIf inhalt.IndexOf("ComboBox") > -1 And eigenschaft = "Text" Then
 
                         Dim inhalt2 As String = Form1.ElementStyle(inhalt).item("Text")
-                        tmp = tmp & "Text" & ":" & inhalt2 & "|"
+                        tmp = tmp & "Text" & ":" & inhalt2.Replace(":", ";;") & "|"
 
                     ElseIf eigenschaft <> "X" And eigenschaft <> "Y" And eigenschaft.IndexOf("Font") = -1 Then
 
@@ -151,8 +151,8 @@ Public Class class_speicher_alle_daten
         Dim folder As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(PfadString)
 
         For Each FileI As System.IO.FileInfo In folder.GetFiles("*.code")
-            tmp = FileI.Name.Substring(0, FileI.Name.IndexOf("."))
-            Form1.ListBox2.Items.Add(FileI.LastWriteTime.ToString & " " & tmp)
+            tmp = Path.GetFileNameWithoutExtension(FileI.Name)
+            Form1.ListBox2.Items.Add(FileI.LastWriteTime.ToString("dd.MM.yyyy HH:mm:ss") & " " & tmp)
 
         Next
     End Sub

@@ -128,7 +128,7 @@ Public Class class_vorschau_webbrowser1
 
         For Each s As String In zoElement.Keys
             If s = "FontName" Then
-                arrayStyle.Add("font-size", Form1.ObjZO(nameElement).Font.Size.ToString)
+                arrayStyle.Add("font-size", Convert.ToString(Form1.ObjZO(nameElement).Font.Size, Globalization.CultureInfo.InvariantCulture))
                 arrayStyle.Add("font-family", Form1.ObjZO(nameElement).Font.Name)
             ElseIf s = "X" Then
                 Form1.ListBox1.Items.Add(nameElement & " X " & Form1.ObjZO(nameElement).location.X.ToString & " Y " & Form1.ObjZO(nameElement).location.Y.ToString)
@@ -192,7 +192,7 @@ Public Class class_vorschau_webbrowser1
 
         For Each s As String In zoElement.Keys
             If s = "FontName" Then
-                arrayStyle.Add("font-size", Form1.ObjZO(nameElement).Font.Size.ToString)
+                arrayStyle.Add("font-size", Convert.ToString(Form1.ObjZO(nameElement).Font.Size, Globalization.CultureInfo.InvariantCulture))
                 arrayStyle.Add("font-family", Form1.ObjZO(nameElement).Font.Name)
                 ' Only a font that is exactly Bold gets font-weight. Bold combined with italic or
                 ' underline gives a different string and is skipped.
@@ -248,7 +248,7 @@ Public Class class_vorschau_webbrowser1
 
         For Each s As String In zoElement.Keys
             If s = "FontName" Then
-                arrayStyle.Add("font-size", Form1.ObjZO(nameElement).Font.Size.ToString)
+                arrayStyle.Add("font-size", Convert.ToString(Form1.ObjZO(nameElement).Font.Size, Globalization.CultureInfo.InvariantCulture))
                 arrayStyle.Add("font-family", Form1.ObjZO(nameElement).Font.Name)
             ElseIf s = "X" Then
                 arrayStyle.Add("left", Form1.ObjZO(nameElement).location.X)
@@ -302,7 +302,7 @@ Public Class class_vorschau_webbrowser1
 
         For Each s As String In zoElement.Keys
             If s = "FontName" Then
-                arrayStyle.Add("font-size", Form1.ObjZO(nameElement).Font.Size.ToString)
+                arrayStyle.Add("font-size", Convert.ToString(Form1.ObjZO(nameElement).Font.Size, Globalization.CultureInfo.InvariantCulture))
                 arrayStyle.Add("font-family", Form1.ObjZO(nameElement).Font.Name)
             ElseIf s = "X" Then
                 arrayStyle.Add("left", Form1.ObjZO(nameElement).location.X)
@@ -416,7 +416,7 @@ Public Class class_vorschau_webbrowser1
 
         For Each s As String In zoElement.Keys
             If s = "FontName" Then
-                arrayStyle.Add("font-size", Form1.ObjZO(nameElement).Font.Size.ToString)
+                arrayStyle.Add("font-size", Convert.ToString(Form1.ObjZO(nameElement).Font.Size, Globalization.CultureInfo.InvariantCulture))
                 arrayStyle.Add("font-family", Form1.ObjZO(nameElement).Font.Name)
                 ' FontStyle.Bold is 1, so this also matches only plain bold, not bold combined
                 ' with other styles.
@@ -472,7 +472,7 @@ Public Class class_vorschau_webbrowser1
 
         For Each s As String In zoElement.Keys
             If s = "FontName" Then
-                arrayStyle.Add("font-size", Form1.ObjZO(nameElement).Font.Size.ToString)
+                arrayStyle.Add("font-size", Convert.ToString(Form1.ObjZO(nameElement).Font.Size, Globalization.CultureInfo.InvariantCulture))
                 arrayStyle.Add("font-family", Form1.ObjZO(nameElement).Font.Name)
             ElseIf s = "X" Then
                 arrayStyle.Add("left", Form1.ObjZO(nameElement).location.X)
@@ -522,7 +522,7 @@ Public Class class_vorschau_webbrowser1
 
         For Each s As String In zoElement.Keys
             If s = "FontName" Then
-                arrayStyle.Add("font-size", Form1.ObjZO(nameElement).Font.Size.ToString)
+                arrayStyle.Add("font-size", Convert.ToString(Form1.ObjZO(nameElement).Font.Size, Globalization.CultureInfo.InvariantCulture))
                 arrayStyle.Add("font-family", Form1.ObjZO(nameElement).Font.Name)
             ElseIf s = "X" Then
                 arrayStyle.Add("left", Form1.ObjZO(nameElement).location.X)
@@ -537,7 +537,7 @@ Public Class class_vorschau_webbrowser1
                 ' The stored alignment is a word (Rechts, Links, Mittig, Block) translated by
                 ' ZO_TextAlign. A word not in that list yields Nothing and an empty text-align.
                 arrayStyle.Add(ZO_HTML(s), ZO_TextAlign("RichTextBox").item(zoElement(s)))
-                Form1.ListBox1.Items.Add(s & "  " & zoElement(s) & " " & ZO_TextAlign(zoElement(s)))
+                Form1.ListBox1.Items.Add(s & "  " & zoElement(s) & " " & ZO_TextAlign("RichTextBox").item(zoElement(s)))
             ElseIf Form1.ZO_style.Contains(s) And s <> "Y" Then
                 Form1.ListBox1.Items.Add("hier " & ZO_HTML(s) & " " & Form1.ElementStyle(nameElement).item(s))
                 arrayStyle.Add(ZO_HTML(s), Form1.ElementStyle(nameElement).item(s))

@@ -118,6 +118,15 @@ Public Class Tests
         Dim zeilen = File.ReadAllLines(Datei("gespeichert")).Where(Function(z) z <> "").ToArray()
         Pruefe(zeilen.Length = 2 AndAlso zeilen(0).StartsWith("Button_") And zeilen(1).StartsWith("Label_"), "one line per element")
         Pruefe(Form1.ListBox2.Items.Cast(Of String).Any(Function(i) i.EndsWith(" gespeichert")), "the project is listed")
+        Form1.TextBox1.Text = "version.2"
+        Klick(Form1.Button1)
+        Pruefe(Form1.ListBox2.Items.Cast(Of String).Any(Function(i) i.EndsWith(" version.2")), "a name with a dot is listed whole")
+        Process.Start("ln", "-s /dev/full """ & Datei("voll") & """").WaitForExit()
+        Form1.TextBox1.Text = "voll"
+        Dim gemeldet = Meldungen.Count
+        Klick(Form1.Button1)
+        File.Delete(Datei("voll"))
+        Pruefe(Meldungen.Count > gemeldet, "a failed write is reported")
         Klick(Form1.Button4)
         Form1.TextBox1.Text = "leer"
         Klick(Form1.Button1)
@@ -130,7 +139,10 @@ Public Class Tests
             vorher.Add(Setze(Kinds(i), 10 + 90 * i, 60 + i))
         Next
         Form1.TextBox1.Text = "geladen"
+        Dim kultur = Globalization.CultureInfo.CurrentCulture
+        Globalization.CultureInfo.CurrentCulture = New Globalization.CultureInfo("en-US")
         Klick(Form1.Button1)
+        Globalization.CultureInfo.CurrentCulture = kultur
         Waehle("geladen")
         Antwort = "No"
         Klick(Form1.ListBox2)
@@ -167,10 +179,19 @@ Public Class Tests
         Waehle("offen")
         Form1.LöschenToolStripMenuItem1.PerformClick()
         Pruefe(Not File.Exists(Datei("offen")) And Form1.newElement.Count = 0, "the open project clears the canvas too")
+        Setze("Button", 10, 10)
+        For Each name In {"mein", "mein projekt"}
+            Form1.TextBox1.Text = name
+            Klick(Form1.Button1)
+        Next
+        Waehle("mein projekt")
+        Form1.LöschenToolStripMenuItem1.PerformClick()
+        Pruefe(File.Exists(Datei("mein")) And Not File.Exists(Datei("mein projekt")), "a name with a space deletes its own file")
     End Sub
 
     Public Shared Sub PreviewAndExport()
         Dim knopf = Setze("Button", 30, 40)
+        knopf.Font = New Font(knopf.Font.FontFamily, 10.5F)
         Bild(Setze("PictureBox", 100, 40))
         Klick(Form1.Button_Vorschau)
         Pruefe(Meldungen.Last = "Bitte geben Sie der Seite einen Namen." And Not Form1.WebBrowser1.Visible, "no name refused")
@@ -184,6 +205,7 @@ Public Class Tests
         Pruefe(Form1.Button_Vorschau.Text = "zum Editor" And Form1.WebBrowser1.Visible, "the preview is shown")
         Klick(Form1.Button_Vorschau)
         Pruefe(Form1.Button_Vorschau.Text = "Vorschau im Browser" And Not Form1.WebBrowser1.Visible, "back to the editor")
+        Pruefe(seite.Contains("font-size:10.5px;"), "a fractional font size with a decimal point")
     End Sub
 
     Public Shared Sub ClearCanvas()
