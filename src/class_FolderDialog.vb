@@ -24,6 +24,7 @@ Public Class class_FolderDialog
                     System.Environment.NewLine & ex.ToString & System.Environment.NewLine)
             End Try
         End If
+        dlg.Dispose()
 
     End Sub
 

@@ -19,8 +19,10 @@ Public Class class_fontDialog
         If (fd.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             _font = fd.Font
             _color = fd.Color
+            fd.Dispose()
             Return New obj(_font, _color)
         Else
+            fd.Dispose()
             Return Nothing
         End If
 

@@ -160,9 +160,8 @@ Public Class class_ladeElemente
                     CallByName(objI, property_element, CallType.Set, Color.FromArgb(liste(property_element)))
                 ElseIf property_element = "FontName" Then
                     Dim lName As String = liste("FontName")
-                    ' The size is converted to a whole number. Only the exact style "Bold" gives
-                    ' bold, and anything else gives regular.
-                    Dim lSize As Integer = liste("FontSize")
+                    ' Only the exact style "Bold" gives bold, and anything else gives regular.
+                    Dim lSize As Single = liste("FontSize")
                     Dim lstyle As FontStyle
                     If liste("FontStyle") = "Bold" Then
                         lstyle = FontStyle.Bold

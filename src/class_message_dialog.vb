@@ -27,7 +27,7 @@ Public Class class_message_dialog
         Dim result As DialogResult = MessageBox.Show(text, _
                                                      "", _
                                                      MessageBoxButtons.OK, _
-                                                     MessageBoxIcon.Question)
+                                                     MessageBoxIcon.Information)
         Return result
 
     End Function

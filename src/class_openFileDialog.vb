@@ -22,9 +22,9 @@ Public Class class_openFileDialog : Implements IDisposable
         Dim fileName As String = ""
 
         If (Form1.OpenFileDialog1.ShowDialog() = DialogResult.OK) Then
-            ' The path only has to contain the folder text somewhere, not start with it. The
-            ' comparison is case sensitive.
-            If Form1.OpenFileDialog1.FileName.IndexOf(Form1.TextBox2.Text.Trim) = -1 Then
+            ' The path has to start with the folder text. The comparison is case sensitive, as is
+            ' the cut of the web root when the page is written.
+            If Not Form1.OpenFileDialog1.FileName.StartsWith(Form1.TextBox2.Text.Trim, StringComparison.Ordinal) Then
                 Using mDial As New class_message_dialog
                     mDial.achtung("Bitte legen Sie die Bilder unterhalb" & vbNewLine & "des angegebenen Webverzeichnis " & Form1.TextBox2.Text.Trim)
                 End Using

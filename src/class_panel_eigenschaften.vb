@@ -39,8 +39,11 @@ Public Class class_panel_eigenschaften
         Dim richtextbox As System.Windows.Forms.RichTextBox
         Dim aktPos = New System.Drawing.Point(20, 50)
 
-        ' Removes the controls of the previously shown element before the panel is rebuilt.
-        Form1.pannelEingabe.Controls.Clear()
+        ' Removes and disposes the controls of the previously shown element before the panel is
+        ' rebuilt.
+        Do While Form1.pannelEingabe.Controls.Count > 0
+            Form1.pannelEingabe.Controls(0).Dispose()
+        Loop
 
         'Title
         label = New System.Windows.Forms.Label
@@ -453,6 +456,7 @@ Public Class class_panel_eigenschaften
         ' values to the element again.
         Me.listeElemente.Item("Width").Text = image.Width.ToString
         Me.listeElemente.Item("Height").Text = image.Height.ToString
+        image.Dispose()
     End Sub
 
 
@@ -674,7 +678,7 @@ Public Class class_panel_eigenschaften
         Dim neuesFont As Font
 
         Dim fontNamen As String
-        Dim fontsize As Integer
+        Dim fontsize As Single
         Dim fontFontFS As FontStyle
 
         Dim empf As Object = New Object
@@ -682,8 +686,7 @@ Public Class class_panel_eigenschaften
         ' The dialog starts from the stored values. Only "Bold" is recognised as a style; anything
         ' else opens as Regular.
         fontNamen = CType(Form1.ElementStyle(Me.nameElementVollst).item("FontName"), String)
-        ' Converting to Integer rounds a fractional size, e.g. 8.25 opens as 8.
-        fontsize = CType(Form1.ElementStyle(Me.nameElementVollst).item("FontSize"), Integer)
+        fontsize = CType(Form1.ElementStyle(Me.nameElementVollst).item("FontSize"), Single)
         If Form1.ElementStyle(Me.nameElementVollst).item("FontStyle") = "Bold" Then
             fontFontFS = FontStyle.Bold
         Else
