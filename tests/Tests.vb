@@ -168,7 +168,7 @@ Public Class Tests
 
     Public Shared Sub DeleteSavedProject()
         Setze("Button", 10, 10)
-        For Each name In {"anderes", "offen"}
+        For Each name In {"anderes", "mein", "mein projekt", "offen"}
             Form1.TextBox1.Text = name
             Klick(Form1.Button1)
         Next
@@ -176,17 +176,12 @@ Public Class Tests
         Form1.LöschenToolStripMenuItem1.PerformClick()
         Pruefe(Not File.Exists(Datei("anderes")) And Not Form1.ListBox2.Items.Cast(Of String).Any(Function(i) i.EndsWith(" anderes")), "the file goes and the list is read again")
         Pruefe(Form1.newElement.Count = 1, "another project leaves the canvas")
-        Waehle("offen")
-        Form1.LöschenToolStripMenuItem1.PerformClick()
-        Pruefe(Not File.Exists(Datei("offen")) And Form1.newElement.Count = 0, "the open project clears the canvas too")
-        Setze("Button", 10, 10)
-        For Each name In {"mein", "mein projekt"}
-            Form1.TextBox1.Text = name
-            Klick(Form1.Button1)
-        Next
         Waehle("mein projekt")
         Form1.LöschenToolStripMenuItem1.PerformClick()
         Pruefe(File.Exists(Datei("mein")) And Not File.Exists(Datei("mein projekt")), "a name with a space deletes its own file")
+        Waehle("offen")
+        Form1.LöschenToolStripMenuItem1.PerformClick()
+        Pruefe(Not File.Exists(Datei("offen")) And Form1.newElement.Count = 0, "the open project clears the canvas too")
     End Sub
 
     Public Shared Sub PreviewAndExport()
