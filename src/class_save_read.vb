@@ -43,16 +43,11 @@ Public Class class_save_read
     ''' Write errors are passed on to the caller.
     ''' </summary>
     Private Shared Sub AddText(ByVal fs As FileStream, ByVal value As String)
-        Try
-
-            ' GetBytes emits no byte-order mark, whatever the constructor flag.
-            Dim info As Byte() = New UTF8Encoding(True).GetBytes(value)
-            ' Eigentliches schreiben des Programms.
-            fs.Write(info, 0, info.Length)
-            fs.Dispose()
-        Catch ex As Exception
-            Throw
-        End Try
+        ' GetBytes emits no byte-order mark, whatever the constructor flag.
+        Dim info As Byte() = New UTF8Encoding(True).GetBytes(value)
+        ' Eigentliches schreiben des Programms.
+        fs.Write(info, 0, info.Length)
+        fs.Dispose()
     End Sub
 
 
@@ -65,9 +60,7 @@ Public Class class_save_read
         Using sr As StreamReader = New StreamReader(iniPath)
 
 
-            For i As Integer = 1 To 1
-                leseIni = sr.ReadToEnd()
-            Next
+            leseIni = sr.ReadToEnd()
         End Using
     End Function
     Function leseDatei(ByVal nameIni As String) As String
@@ -77,9 +70,7 @@ Public Class class_save_read
         Using sr As StreamReader = New StreamReader(path)
 
 
-            For i As Integer = 1 To 1
-                leseDatei = sr.ReadToEnd()
-            Next
+            leseDatei = sr.ReadToEnd()
         End Using
     End Function
 
