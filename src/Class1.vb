@@ -43,7 +43,7 @@ Public Class zusatzelemente
     End Sub
 
     Function getElemente() As SortedList
-        Dim zusatzElemente As New SortedList
+        Dim zusatzElemente As SortedList
         Dim grund As New grundelemente
 
         zusatzElemente = grund.getElemente()

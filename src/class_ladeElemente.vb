@@ -97,9 +97,6 @@ Public Class class_ladeElemente
     End Sub
     Sub RadioButtonUP()
         Try
-            Dim liste As New SortedList
-            liste = Form1.ElementStyle(nameVollst)
-
             Dim objTemp As New RadioButton
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
             AddHandler objTemp.MouseClick, AddressOf myClickNewButton
@@ -111,9 +108,6 @@ Public Class class_ladeElemente
     End Sub
     Sub CheckBoxUP()
         Try
-            Dim liste As New SortedList
-            liste = Form1.ElementStyle(nameVollst)
-
             Dim objTemp As New CheckBox
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
             AddHandler objTemp.MouseClick, AddressOf myClickNewButton
@@ -133,8 +127,7 @@ Public Class class_ladeElemente
         Try
             Dim nameKurz As String
             nameKurz = nameVollst
-            Dim liste As New SortedList
-            liste = Form1.ElementStyle(nameVollst)
+            Dim liste As SortedList = Form1.ElementStyle(nameVollst)
 
             ' The rich text content is kept in ablageText under the full name. It is added on
             ' first load and overwritten on reload, so a repeat load does not throw on a duplicate
@@ -231,9 +224,7 @@ Public Class class_ladeElemente
 
     Sub PictureBoxUP()
         Try
-            Dim liste As New SortedList
-
-            liste = Form1.ElementStyle(nameVollst)
+            Dim liste As SortedList = Form1.ElementStyle(nameVollst)
             Dim name As String
             name = nameVollst
             Dim ablage As New PictureBox

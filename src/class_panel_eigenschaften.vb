@@ -681,7 +681,7 @@ Public Class class_panel_eigenschaften
         Dim fontsize As Single
         Dim fontFontFS As FontStyle
 
-        Dim empf As Object = New Object
+        Dim empf As Object
 
         ' The dialog starts from the stored values. Only "Bold" is recognised as a style; anything
         ' else opens as Regular.

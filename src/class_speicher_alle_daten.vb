@@ -41,8 +41,7 @@ Public Class class_speicher_alle_daten
                 ' as the element index.
                 If inhalt.IndexOf("_") = -1 Then Continue For 'nur controls in Panel2
 
-                Dim SL As Collections.SortedList = New Collections.SortedList
-                SL = Form1.ElementStyle(inhalt)
+                Dim SL As Collections.SortedList = Form1.ElementStyle(inhalt)
 
                 Form1.ListBox1.Items.Add("result von " & inhalt)
                 tmp = tmp & inhalt & "|"
@@ -121,9 +120,6 @@ Public Class class_speicher_alle_daten
 
             Form1.ListBox1.Items.Add("pfadSave " & dateiNameImport)
 
-            Dim pfadSave As String = System.IO.Path.GetDirectoryName(Application.ExecutablePath) _
-                               & "\" & dateiNameImport
-            Dim fi As New FileInfo(pfadSave)
             Using mod1_codeStyle As New class_save_read
                 mod1_codeStyle.schreibeIni(dateiNameImport, tmp)
             End Using

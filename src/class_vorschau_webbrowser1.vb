@@ -117,7 +117,7 @@ Public Class class_vorschau_webbrowser1
 
     Function formButton()
         Dim text As String
-        Dim zoElement As New SortedList
+        Dim zoElement As SortedList
         Dim zoStyle As String
         ' This is rebuilt for every element. SortedList.Add throws on a repeated key, so each CSS
         ' property may be added only once per element. The sorted keys also make the properties
@@ -184,7 +184,7 @@ Public Class class_vorschau_webbrowser1
 
     Function formLabel()
         Dim text As String
-        Dim zoElement As New SortedList
+        Dim zoElement As SortedList
         Dim zoStyle As String
         arrayStyle = New SortedList
 
@@ -240,7 +240,7 @@ Public Class class_vorschau_webbrowser1
 
     Function formTextBox()
         Dim text As String
-        Dim zoElement As New SortedList
+        Dim zoElement As SortedList
         Dim zoStyle As String
         arrayStyle = New SortedList
 
@@ -294,7 +294,7 @@ Public Class class_vorschau_webbrowser1
     Function formComboBox()
         Dim text As String
         Dim zoListe As String = ""
-        Dim zoElement As New SortedList
+        Dim zoElement As SortedList
         Dim zoStyle As String
         arrayStyle = New SortedList
 
@@ -354,7 +354,7 @@ Public Class class_vorschau_webbrowser1
     Function formPictureBox()
         Dim text As String
         Dim zoListe As String
-        Dim zoElement As New SortedList
+        Dim zoElement As SortedList
         Dim zoStyle As String
         arrayStyle = New SortedList
 
@@ -408,7 +408,7 @@ Public Class class_vorschau_webbrowser1
 
     Function formRadioButton()
         Dim text As String
-        Dim zoElement As New SortedList
+        Dim zoElement As SortedList
         Dim zoStyle As String
         arrayStyle = New SortedList
 
@@ -464,7 +464,7 @@ Public Class class_vorschau_webbrowser1
 
     Function formCheckBox()
         Dim text As String
-        Dim zoElement As New SortedList
+        Dim zoElement As SortedList
         Dim zoStyle As String
         arrayStyle = New SortedList
 
@@ -514,7 +514,7 @@ Public Class class_vorschau_webbrowser1
 
     Function formRichTextBox()
         Dim text As String
-        Dim zoElement As New SortedList
+        Dim zoElement As SortedList
         Dim zoStyle As String
         arrayStyle = New SortedList
 
