@@ -3,7 +3,7 @@ Public Class class_fontDialog
     Private _font As Font
     Private _color As Color
     Sub New(ByVal _fontI As Object, ByVal _colorI As Object)
-        _font = CType(_fontI, Font)
+        _font = _fontI
         _color = _colorI
     End Sub
     Public Function oeffneFontDialog() As Object
@@ -61,7 +61,7 @@ Public Class obj
     Private _font As Font
     Private _color As Color
     Sub New(ByVal _fontI As Object, ByVal _colorI As Object)
-        _font = CType(_fontI, Font)
+        _font = _fontI
         _color = _colorI
     End Sub
     Public Property Font() As Font

@@ -176,7 +176,7 @@ Public Class class_ladeElemente
                     ' the whole element in the Catch.
                     Form1.InhaltComboBox.Add(nameVollst, New SortedList)
                     If liste("Text").indexOf(("++")) > -1 Then
-                        For Each intmp As String In liste("Text").ToString.Split(CType("+", Char))
+                        For Each intmp As String In liste("Text").ToString.Split("+"c)
                             If intmp <> "" Then
                                 Form1.InhaltComboBox(nameVollst).add(intmp, Now)
                                 objI.items.add(intmp)

@@ -707,17 +707,17 @@ Public Class class_panel_eigenschaften
         Try
             ' The ForeColor box is a colour swatch, so the colour goes to its background.
             Me.listeElemente.Item("ForeColor").BackColor = empf.Color
-            Me.listeElemente.Item("FontName").text = CType(empf.Font.Name, String)
-            Me.listeElemente.Item("FontSize").text = CType(empf.Font.Size.ToString, String)
+            Me.listeElemente.Item("FontName").text = empf.Font.Name
+            Me.listeElemente.Item("FontSize").text = empf.Font.Size.ToString
             Form1.aktObj.ForeColor = empf.Color
 
             ' Only colour, name and size are written to ElementStyle. The chosen style reaches the
             ' element only through the font object.
-            Form1.ElementStyle(Me.nameElementVollst).item("ForeColor") = CType(empf.Color.ToARgb, Integer)
-            Form1.ElementStyle(Me.nameElementVollst).item("FontName") = CType(empf.Font.Name, String)
-            Form1.ElementStyle(Me.nameElementVollst).item("FontSize") = CType(empf.Font.Size, Single)
+            Form1.ElementStyle(Me.nameElementVollst).item("ForeColor") = empf.Color.ToARgb
+            Form1.ElementStyle(Me.nameElementVollst).item("FontName") = empf.Font.Name
+            Form1.ElementStyle(Me.nameElementVollst).item("FontSize") = empf.Font.Size
 
-            Form1.aktObj.font = CType(empf.Font, Font)
+            Form1.aktObj.font = empf.Font
         Catch ex As Exception
             MsgBox("f Font " + ex.Message)
         End Try
@@ -816,7 +816,7 @@ Public Class class_panel_eigenschaften
                 ' The active menu entry's Gruppe value is created if missing and then set before
                 ' its click handler is rerun with the stored sender and arguments.
                 If Form1.Gruppe.IndexOfKey(Form1.aktives_menue_sender.Name) = -1 Then
-                    Form1.Gruppe.Add(Form1.aktives_menue_sender.Name, CInt(0))
+                    Form1.Gruppe.Add(Form1.aktives_menue_sender.Name, 0)
                 End If
 
                 Form1.Gruppe.Item(Form1.aktives_menue_sender.Name) = 3

@@ -105,7 +105,7 @@ Public Class class_speicher_alle_daten
                     ElseIf eigenschaft <> "X" And eigenschaft <> "Y" And eigenschaft.IndexOf("Font") = -1 Then
 
                         Form1.ListBox1.Items.Add("g " & eigenschaft & " " & SL(eigenschaft).ToString)
-                        tmp = tmp & eigenschaft & ":" & SL(eigenschaft).ToString.ToString.Replace(":", ";;") & "|"
+                        tmp = tmp & eigenschaft & ":" & SL(eigenschaft).ToString.Replace(":", ";;") & "|"
 
                     End If
 
@@ -134,7 +134,7 @@ Public Class class_speicher_alle_daten
 
     Private Function getHexColor(ByVal wertI As Color) As String
         ' Example: R=255, G=10, B=200 gives "#FF0AC8". Each channel is padded to two hex digits.
-        Return ("#" & Hex(wertI.R).ToString.PadLeft(2, "0"c) & Hex(wertI.G).ToString.PadLeft(2, "0"c) & Hex(wertI.B).ToString.PadLeft(2, "0"c))
+        Return ("#" & Hex(wertI.R).PadLeft(2, "0"c) & Hex(wertI.G).PadLeft(2, "0"c) & Hex(wertI.B).PadLeft(2, "0"c))
     End Function
     Public Sub LadeAlleSourceCodeDateien()
         Form1.ListBox2.Items.Clear()
