@@ -572,14 +572,14 @@ Public Class Form1
 
     Public Sub key_Event(ByVal system As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
-        ' KeysNumLock is toggled on every key value 144, starting from the state read in
+        ' KeysNumLock is toggled on every NumLock key, starting from the state read in
         ' Form1_Load; the warning is shown only when it goes from True to False.
-        If KeysNumLock = True And e.KeyValue = 144 Then
+        If KeysNumLock = True And e.KeyValue = Keys.NumLock Then
             Using c As New class_message_dialog
                 c.achtung("Bitte aktivieren Sie den NummernBlock mit der 'Num'-Taste." & vbCrLf & "Sonst ist die Funktion 'Verschieben mittels key' nicht möglich.")
             End Using
             KeysNumLock = False
-        ElseIf KeysNumLock = False And e.KeyValue = 144 Then
+        ElseIf KeysNumLock = False And e.KeyValue = Keys.NumLock Then
             KeysNumLock = True
         ElseIf aktObj Is Nothing Or keyMouse = "mouse" Then
 

@@ -257,7 +257,7 @@ Public Class class_panel_eigenschaften
                 ' Label and Button store a ContentAlignment, TextBox a HorizontalAlignment, and
                 ' both arrive here as numbers. Links matches HorizontalAlignment.Left (0) or
                 ' ContentAlignment.MiddleLeft (16).
-                If Wert = 0 Or Wert = 16 Then
+                If Wert = HorizontalAlignment.Left Or Wert = ContentAlignment.MiddleLeft Then
 
                     buttonl.ForeColor = Color.Red
                 End If
@@ -270,7 +270,7 @@ Public Class class_panel_eigenschaften
                 buttonm = New System.Windows.Forms.Button
                 ' Mittig matches HorizontalAlignment.Center (2) or ContentAlignment.MiddleCenter
                 ' (32), the values change_align writes.
-                If Wert = 2 Or Wert = 32 Then
+                If Wert = HorizontalAlignment.Center Or Wert = ContentAlignment.MiddleCenter Then
 
                     buttonm.ForeColor = Color.Red
                 End If
@@ -284,7 +284,7 @@ Public Class class_panel_eigenschaften
                 buttonr = New System.Windows.Forms.Button
                 ' Rechts matches HorizontalAlignment.Right (1) or ContentAlignment.MiddleRight
                 ' (64).
-                If Wert = 1 Or Wert = 64 Then
+                If Wert = HorizontalAlignment.Right Or Wert = ContentAlignment.MiddleRight Then
 
                     buttonr.ForeColor = Color.Red
                 End If

@@ -187,8 +187,8 @@ Public Class class_speicher_alle_daten
 
                 End Using
 
-                ' 7 matches MsgBoxResult.No. Any other answer goes on and discards the work area.
-                If abfrage = 7 Then Exit Sub
+                ' Any answer but No goes on and discards the work area.
+                If abfrage = MsgBoxResult.No Then Exit Sub
 
             End If
 
