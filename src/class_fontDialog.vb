@@ -20,7 +20,7 @@ Public Class class_fontDialog
             _font = fd.Font
             _color = fd.Color
             fd.Dispose()
-            Return New obj(_font, _color)
+            Return New fontUndFarbe(_font, _color)
         Else
             fd.Dispose()
             Return Nothing
@@ -54,7 +54,7 @@ Public Class class_fontDialog
 
 End Class
 
-Public Class obj
+Public Class fontUndFarbe
 
 #Region "Eigenschaft"
 

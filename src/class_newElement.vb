@@ -126,62 +126,62 @@ Public Class class_newElement : Implements IDisposable
         Form1.elemCounter += 1
 
 
-        Dim newButton As New System.Windows.Forms.Label
+        Dim newControl As New System.Windows.Forms.Label
         sl.Add("id", strID)
-        newButton.Location = Form1.posMouse
+        newControl.Location = Form1.posMouse
         sl.Add("JSB", "onclick")
         sl.Add("JST", "aktion(this);")
-        sl.Add("X", newButton.Location.X)
-        sl.Add("Y", newButton.Location.Y)
+        sl.Add("X", newControl.Location.X)
+        sl.Add("Y", newControl.Location.Y)
 
-        newButton.Width = 75
-        sl.Add("Width", newButton.Width)
-        newButton.Height = 23
-        sl.Add("Height", newButton.Height)
+        newControl.Width = 75
+        sl.Add("Width", newControl.Width)
+        newControl.Height = 23
+        sl.Add("Height", newControl.Height)
 
-        newButton.BackColor = System.Drawing.Color.Red
-        sl.Add("BackColor", newButton.BackColor.ToArgb)
+        newControl.BackColor = System.Drawing.Color.Red
+        sl.Add("BackColor", newControl.BackColor.ToArgb)
 
-        newButton.ForeColor = System.Drawing.Color.Black
-        sl.Add("ForeColor", newButton.ForeColor.ToArgb)
+        newControl.ForeColor = System.Drawing.Color.Black
+        sl.Add("ForeColor", newControl.ForeColor.ToArgb)
 
         dnB = "Verdana"
         Dim gr As Integer = 12
-        newButton.Font = New Font(dnB, gr)
+        newControl.Font = New Font(dnB, gr)
         sl.Add("FontName", dnB)
         sl.Add("FontSize", gr)
 
-        newButton.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
-        sl.Add("TextAlign", newButton.TextAlign)
+        newControl.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        sl.Add("TextAlign", newControl.TextAlign)
 
         ' Unlike the button, the label's text starts as its own id.
-        newButton.Text = strID
-        sl.Add("Text", newButton.Text)
+        newControl.Text = strID
+        sl.Add("Text", newControl.Text)
 
-        newButton.Name = strID
+        newControl.Name = strID
 
 
-        AddHandler newButton.MouseDown, AddressOf ContextMenue
-        AddHandler newButton.MouseClick, AddressOf myClickNewButton
-        AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseDown, AddressOf ContextMenue
+        AddHandler newControl.MouseClick, AddressOf myClickNewButton
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
-        Form1.SplitContainer1.Panel2.Controls.Add(newButton)
-        newButton.BringToFront()
+        Form1.SplitContainer1.Panel2.Controls.Add(newControl)
+        newControl.BringToFront()
 
         ' Für jedes neue Element wird auch ein Label erzeugt, das die Koordinaten anzeigt 
         Dim newLabel As Label
-        newLabel = erzeugeKoorLabel(newButton)
+        newLabel = erzeugeKoorLabel(newControl)
         newLabel.Name = strID
         Form1.SplitContainer1.Panel2.Controls.Add(newLabel)
         newLabel.BringToFront()
 
-        Form1.ObjZO.Add(strID, newButton)
+        Form1.ObjZO.Add(strID, newControl)
         Form1.LabelZO.Add(strID, newLabel)
         If Form1.CheckBox3.Checked = False Then
             newLabel.Visible = False
         End If
-        Form1.newElement.Add(strID, newButton)
+        Form1.newElement.Add(strID, newControl)
         Form1.ElementStyle.Add(strID, sl)
 
     End Sub
@@ -194,64 +194,64 @@ Public Class class_newElement : Implements IDisposable
         Dim strID As String = "TextBox_" & Form1.elemCounter
         Form1.elemCounter += 1
 
-        Dim newButton As New System.Windows.Forms.TextBox
+        Dim newControl As New System.Windows.Forms.TextBox
         sl.Add("id", strID)
-        newButton.Location = Form1.posMouse
+        newControl.Location = Form1.posMouse
         sl.Add("JSB", "onclick")
         sl.Add("JST", "aktion(this);")
-        sl.Add("X", newButton.Location.X)
-        sl.Add("Y", newButton.Location.Y)
+        sl.Add("X", newControl.Location.X)
+        sl.Add("Y", newControl.Location.Y)
 
-        newButton.Width = 75
-        sl.Add("Width", newButton.Width)
-        newButton.Height = 23
-        sl.Add("Height", newButton.Height)
+        newControl.Width = 75
+        sl.Add("Width", newControl.Width)
+        newControl.Height = 23
+        sl.Add("Height", newControl.Height)
 
-        newButton.BackColor = System.Drawing.Color.Red
-        sl.Add("BackColor", newButton.BackColor.ToArgb)
+        newControl.BackColor = System.Drawing.Color.Red
+        sl.Add("BackColor", newControl.BackColor.ToArgb)
 
-        newButton.ForeColor = System.Drawing.Color.Black
-        sl.Add("ForeColor", newButton.ForeColor.ToArgb)
+        newControl.ForeColor = System.Drawing.Color.Black
+        sl.Add("ForeColor", newControl.ForeColor.ToArgb)
 
         dnB = "Verdana"
         Dim gr As Integer = 12
-        newButton.Font = New Font(dnB, gr)
+        newControl.Font = New Font(dnB, gr)
         sl.Add("FontName", dnB)
         sl.Add("FontSize", gr)
 
-        newButton.TextAlign = HorizontalAlignment.Center
-        sl.Add("TextAlign", newButton.TextAlign)
+        newControl.TextAlign = HorizontalAlignment.Center
+        sl.Add("TextAlign", newControl.TextAlign)
 
-        newButton.Text = strID
-        sl.Add("Text", newButton.Text)
+        newControl.Text = strID
+        sl.Add("Text", newControl.Text)
 
-        newButton.Name = strID
+        newControl.Name = strID
         ' Keeps typing from changing Text, which is already recorded in sl. KeyDown still reaches
         ' myKeyDownNewButton.
-        newButton.ReadOnly = True
+        newControl.ReadOnly = True
 
 
-        AddHandler newButton.MouseDown, AddressOf ContextMenue
-        AddHandler newButton.MouseClick, AddressOf myClickNewButton
-        AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseDown, AddressOf ContextMenue
+        AddHandler newControl.MouseClick, AddressOf myClickNewButton
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
-        Form1.SplitContainer1.Panel2.Controls.Add(newButton)
-        newButton.BringToFront()
+        Form1.SplitContainer1.Panel2.Controls.Add(newControl)
+        newControl.BringToFront()
 
         ' Für jedes neue Element wird auch ein Label erzeugt, das die Koordinaten anzeigt 
         Dim newLabel As Label
-        newLabel = erzeugeKoorLabel(newButton)
+        newLabel = erzeugeKoorLabel(newControl)
         newLabel.Name = strID
         Form1.SplitContainer1.Panel2.Controls.Add(newLabel)
         newLabel.BringToFront()
 
-        Form1.ObjZO.Add(strID, newButton)
+        Form1.ObjZO.Add(strID, newControl)
         Form1.LabelZO.Add(strID, newLabel)
         If Form1.CheckBox3.Checked = False Then
             newLabel.Visible = False
         End If
-        Form1.newElement.Add(strID, newButton)
+        Form1.newElement.Add(strID, newControl)
         Form1.ElementStyle.Add(strID, sl)
 
     End Sub
@@ -263,62 +263,62 @@ Public Class class_newElement : Implements IDisposable
         Dim strID As String = "ComboBox_" & Form1.elemCounter
         Form1.elemCounter += 1
 
-        Dim newButton As New System.Windows.Forms.ComboBox
+        Dim newControl As New System.Windows.Forms.ComboBox
         sl.Add("id", strID)
-        newButton.Location = Form1.posMouse
+        newControl.Location = Form1.posMouse
         ' A combo box reports its choice through onchange instead of onclick.
         sl.Add("JSB", "onchange")
         sl.Add("JST", "aktion(this);")
-        sl.Add("X", newButton.Location.X)
-        sl.Add("Y", newButton.Location.Y)
+        sl.Add("X", newControl.Location.X)
+        sl.Add("Y", newControl.Location.Y)
 
-        newButton.Width = 75
-        sl.Add("Width", newButton.Width)
-        newButton.Height = 23
-        sl.Add("Height", newButton.Height)
+        newControl.Width = 75
+        sl.Add("Width", newControl.Width)
+        newControl.Height = 23
+        sl.Add("Height", newControl.Height)
 
-        newButton.BackColor = System.Drawing.Color.Red
-        sl.Add("BackColor", newButton.BackColor.ToArgb)
+        newControl.BackColor = System.Drawing.Color.Red
+        sl.Add("BackColor", newControl.BackColor.ToArgb)
 
-        newButton.ForeColor = System.Drawing.Color.Black
-        sl.Add("ForeColor", newButton.ForeColor.ToArgb)
+        newControl.ForeColor = System.Drawing.Color.Black
+        sl.Add("ForeColor", newControl.ForeColor.ToArgb)
 
         dnB = "Verdana"
         Dim gr As Integer = 12
-        newButton.Font = New Font(dnB, gr)
+        newControl.Font = New Font(dnB, gr)
         sl.Add("FontName", dnB)
         sl.Add("FontSize", gr)
 
-        newButton.Text = strID
-        sl.Add("Text", newButton.Text)
+        newControl.Text = strID
+        sl.Add("Text", newControl.Text)
 
         ' The control has no TextAlign property, so only a fixed string is recorded.
         sl.Add("TextAlign", "Mittig")
 
-        newButton.Name = strID
+        newControl.Name = strID
 
 
-        AddHandler newButton.MouseDown, AddressOf ContextMenue
-        AddHandler newButton.MouseClick, AddressOf myClickNewButton
-        AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseDown, AddressOf ContextMenue
+        AddHandler newControl.MouseClick, AddressOf myClickNewButton
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
-        Form1.SplitContainer1.Panel2.Controls.Add(newButton)
-        newButton.BringToFront()
+        Form1.SplitContainer1.Panel2.Controls.Add(newControl)
+        newControl.BringToFront()
 
         ' Für jedes neue Element wird auch ein Label erzeugt, das die Koordinaten anzeigt 
         Dim newLabel As Label
-        newLabel = erzeugeKoorLabel(newButton)
+        newLabel = erzeugeKoorLabel(newControl)
         newLabel.Name = strID
         Form1.SplitContainer1.Panel2.Controls.Add(newLabel)
         newLabel.BringToFront()
 
-        Form1.ObjZO.Add(strID, newButton)
+        Form1.ObjZO.Add(strID, newControl)
         Form1.LabelZO.Add(strID, newLabel)
         If Form1.CheckBox3.Checked = False Then
             newLabel.Visible = False
         End If
-        Form1.newElement.Add(strID, newButton)
+        Form1.newElement.Add(strID, newControl)
         Form1.ElementStyle.Add(strID, sl)
 
     End Sub
@@ -331,48 +331,48 @@ Public Class class_newElement : Implements IDisposable
         Form1.elemCounter += 1
 
         ' The picture element records no colours or font.
-        Dim newButton As New System.Windows.Forms.PictureBox
+        Dim newControl As New System.Windows.Forms.PictureBox
         sl.Add("id", strID)
-        newButton.Location = Form1.posMouse
+        newControl.Location = Form1.posMouse
         sl.Add("JSB", "onclick")
         sl.Add("JST", "aktion(this);")
-        sl.Add("X", newButton.Location.X)
-        sl.Add("Y", newButton.Location.Y)
+        sl.Add("X", newControl.Location.X)
+        sl.Add("Y", newControl.Location.Y)
 
-        newButton.Width = 25
-        sl.Add("Width", newButton.Width)
-        newButton.Height = 25
-        sl.Add("Height", newButton.Height)
+        newControl.Width = 25
+        sl.Add("Width", newControl.Width)
+        newControl.Height = 25
+        sl.Add("Height", newControl.Height)
 
-        newButton.BackColor = System.Drawing.Color.Red
+        newControl.BackColor = System.Drawing.Color.Red
 
         ' The resource image is only shown on the canvas and is not recorded in sl.
-        newButton.Image = My.Resources.ixriro
-        newButton.Name = strID
+        newControl.Image = My.Resources.ixriro
+        newControl.Name = strID
         ' The Image key exists from creation on, alongside the size and position.
         sl.Add("Image", "")
 
-        AddHandler newButton.MouseDown, AddressOf ContextMenue
-        AddHandler newButton.MouseClick, AddressOf myClickNewButton
-        AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseDown, AddressOf ContextMenue
+        AddHandler newControl.MouseClick, AddressOf myClickNewButton
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
-        Form1.SplitContainer1.Panel2.Controls.Add(newButton)
-        newButton.BringToFront()
+        Form1.SplitContainer1.Panel2.Controls.Add(newControl)
+        newControl.BringToFront()
 
         ' Für jedes neue Element wird auch ein Label erzeugt, das die Koordinaten anzeigt 
         Dim newLabel As Label
-        newLabel = erzeugeKoorLabel(newButton)
+        newLabel = erzeugeKoorLabel(newControl)
         newLabel.Name = strID
         Form1.SplitContainer1.Panel2.Controls.Add(newLabel)
         newLabel.BringToFront()
 
-        Form1.ObjZO.Add(strID, newButton)
+        Form1.ObjZO.Add(strID, newControl)
         Form1.LabelZO.Add(strID, newLabel)
         If Form1.CheckBox3.Checked = False Then
             newLabel.Visible = False
         End If
-        Form1.newElement.Add(strID, newButton)
+        Form1.newElement.Add(strID, newControl)
         Form1.ElementStyle.Add(strID, sl)
 
     End Sub
@@ -384,67 +384,67 @@ Public Class class_newElement : Implements IDisposable
         Dim strID As String = "RadioButton_" & Form1.elemCounter
         Form1.elemCounter += 1
 
-        Dim newButton As New System.Windows.Forms.RadioButton
+        Dim newControl As New System.Windows.Forms.RadioButton
         sl.Add("id", strID)
-        newButton.Location = Form1.posMouse
+        newControl.Location = Form1.posMouse
         sl.Add("JSB", "onclick")
         sl.Add("JST", "aktion(this);")
-        sl.Add("X", newButton.Location.X)
-        sl.Add("Y", newButton.Location.Y)
+        sl.Add("X", newControl.Location.X)
+        sl.Add("Y", newControl.Location.Y)
 
-        newButton.BackColor = System.Drawing.Color.Red
-        newButton.Text = strID
-        sl.Add("Text", newButton.Text)
+        newControl.BackColor = System.Drawing.Color.Red
+        newControl.Text = strID
+        sl.Add("Text", newControl.Text)
 
         ' Width depends on Text, so Text must be set first. "RadioButton_7" has 13 characters: 13
         ' + 13*6 = 91. Each further counter digit adds 6.
-        newButton.Width = 13 + (newButton.Text.Length * 6)
-        sl.Add("Width", newButton.Width)
-        newButton.Height = 20
-        sl.Add("Height", newButton.Height)
+        newControl.Width = 13 + (newControl.Text.Length * 6)
+        sl.Add("Width", newControl.Width)
+        newControl.Height = 20
+        sl.Add("Height", newControl.Height)
 
         ' Every radio button gets the same group value at creation.
         sl.Add("Gruppe", "Gruppe")
 
-        newButton.BackColor = System.Drawing.Color.Red
-        sl.Add("BackColor", newButton.BackColor.ToArgb)
+        newControl.BackColor = System.Drawing.Color.Red
+        sl.Add("BackColor", newControl.BackColor.ToArgb)
 
-        newButton.ForeColor = System.Drawing.Color.Black
-        sl.Add("ForeColor", newButton.ForeColor.ToArgb)
+        newControl.ForeColor = System.Drawing.Color.Black
+        sl.Add("ForeColor", newControl.ForeColor.ToArgb)
 
         dnB = "Verdana"
         Dim gr As Integer = 12
-        newButton.Font = New Font(dnB, gr)
+        newControl.Font = New Font(dnB, gr)
         sl.Add("FontName", dnB)
         sl.Add("FontSize", gr)
 
-        newButton.Checked = True
-        sl.Add("Checked", newButton.Checked)
+        newControl.Checked = True
+        sl.Add("Checked", newControl.Checked)
 
-        newButton.Name = strID
+        newControl.Name = strID
 
 
-        AddHandler newButton.MouseDown, AddressOf ContextMenue
-        AddHandler newButton.MouseClick, AddressOf myClickNewButton
-        AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseDown, AddressOf ContextMenue
+        AddHandler newControl.MouseClick, AddressOf myClickNewButton
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
-        Form1.SplitContainer1.Panel2.Controls.Add(newButton)
-        newButton.BringToFront()
+        Form1.SplitContainer1.Panel2.Controls.Add(newControl)
+        newControl.BringToFront()
 
         ' Für jedes neue Element wird auch ein Label erzeugt, das die Koordinaten anzeigt 
         Dim newLabel As Label
-        newLabel = erzeugeKoorLabel(newButton)
+        newLabel = erzeugeKoorLabel(newControl)
         newLabel.Name = strID
         Form1.SplitContainer1.Panel2.Controls.Add(newLabel)
         newLabel.BringToFront()
 
-        Form1.ObjZO.Add(strID, newButton)
+        Form1.ObjZO.Add(strID, newControl)
         Form1.LabelZO.Add(strID, newLabel)
         If Form1.CheckBox3.Checked = False Then
             newLabel.Visible = False
         End If
-        Form1.newElement.Add(strID, newButton)
+        Form1.newElement.Add(strID, newControl)
         Form1.ElementStyle.Add(strID, sl)
 
     End Sub
@@ -456,67 +456,67 @@ Public Class class_newElement : Implements IDisposable
         Dim strID As String = "CheckBox_" & Form1.elemCounter
         Form1.elemCounter += 1
 
-        Dim newButton As New System.Windows.Forms.CheckBox
-        newButton.Location = Form1.posMouse
+        Dim newControl As New System.Windows.Forms.CheckBox
+        newControl.Location = Form1.posMouse
         sl.Add("JSB", "onclick")
         sl.Add("JST", "aktion(this);")
         sl.Add("id", strID)
-        sl.Add("X", newButton.Location.X)
-        sl.Add("Y", newButton.Location.Y)
+        sl.Add("X", newControl.Location.X)
+        sl.Add("Y", newControl.Location.Y)
 
-        newButton.BackColor = System.Drawing.Color.Red
-        newButton.Text = strID
-        sl.Add("Text", newButton.Text)
+        newControl.BackColor = System.Drawing.Color.Red
+        newControl.Text = strID
+        sl.Add("Text", newControl.Text)
 
         ' Same rule as the radio button with a base of 15. "CheckBox_7" has 10 characters: 15 +
         ' 10*6 = 75.
-        newButton.Width = 15 + (newButton.Text.Length * 6)
-        sl.Add("Width", newButton.Width)
-        newButton.Height = 20
-        sl.Add("Height", newButton.Height)
+        newControl.Width = 15 + (newControl.Text.Length * 6)
+        sl.Add("Width", newControl.Width)
+        newControl.Height = 20
+        sl.Add("Height", newControl.Height)
 
-        newButton.Checked = True
-        sl.Add("Checked", newButton.Checked)
+        newControl.Checked = True
+        sl.Add("Checked", newControl.Checked)
 
         dnB = "Verdana"
         Dim gr As Integer = 12
-        newButton.Font = New Font(dnB, gr)
+        newControl.Font = New Font(dnB, gr)
         sl.Add("FontName", dnB)
         sl.Add("FontSize", gr)
 
         ' Check boxes carry the same group value as radio buttons.
         sl.Add("Gruppe", "Gruppe")
 
-        newButton.BackColor = System.Drawing.Color.Red
-        sl.Add("BackColor", newButton.BackColor.ToArgb)
+        newControl.BackColor = System.Drawing.Color.Red
+        sl.Add("BackColor", newControl.BackColor.ToArgb)
 
-        newButton.ForeColor = System.Drawing.Color.Black
-        sl.Add("ForeColor", newButton.ForeColor.ToArgb)
+        newControl.ForeColor = System.Drawing.Color.Black
+        sl.Add("ForeColor", newControl.ForeColor.ToArgb)
 
-        newButton.Name = strID
+        newControl.Name = strID
 
 
-        AddHandler newButton.MouseDown, AddressOf ContextMenue
-        AddHandler newButton.MouseClick, AddressOf myClickNewButton
-        AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseDown, AddressOf ContextMenue
+        AddHandler newControl.MouseClick, AddressOf myClickNewButton
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
-        Form1.SplitContainer1.Panel2.Controls.Add(newButton)
-        newButton.BringToFront()
+        Form1.SplitContainer1.Panel2.Controls.Add(newControl)
+        newControl.BringToFront()
 
         ' Für jedes neue Element wird auch ein Label erzeugt, das die Koordinaten anzeigt 
         Dim newLabel As Label
-        newLabel = erzeugeKoorLabel(newButton)
+        newLabel = erzeugeKoorLabel(newControl)
         newLabel.Name = strID
         Form1.SplitContainer1.Panel2.Controls.Add(newLabel)
         newLabel.BringToFront()
 
-        Form1.ObjZO.Add(strID, newButton)
+        Form1.ObjZO.Add(strID, newControl)
         Form1.LabelZO.Add(strID, newLabel)
         If Form1.CheckBox3.Checked = False Then
             newLabel.Visible = False
         End If
-        Form1.newElement.Add(strID, newButton)
+        Form1.newElement.Add(strID, newControl)
         Form1.ElementStyle.Add(strID, sl)
 
     End Sub
@@ -529,68 +529,68 @@ Public Class class_newElement : Implements IDisposable
         Dim strID As String = "RichTextBox_" & Form1.elemCounter
         Form1.elemCounter += 1
 
-        Dim newButton As New System.Windows.Forms.RichTextBox
+        Dim newControl As New System.Windows.Forms.RichTextBox
         sl.Add("id", strID)
-        newButton.Location = Form1.posMouse
+        newControl.Location = Form1.posMouse
         sl.Add("JSB", "onclick")
         sl.Add("JST", "aktion(this);")
-        sl.Add("X", newButton.Location.X)
-        sl.Add("Y", newButton.Location.Y)
+        sl.Add("X", newControl.Location.X)
+        sl.Add("Y", newControl.Location.Y)
 
-        newButton.Width = 75
-        sl.Add("Width", newButton.Width)
-        newButton.Height = 75
-        sl.Add("Height", newButton.Height)
+        newControl.Width = 75
+        sl.Add("Width", newControl.Width)
+        newControl.Height = 75
+        sl.Add("Height", newControl.Height)
 
         ' With no scroll bars, none take room inside the recorded 75x75 area.
-        newButton.ScrollBars = RichTextBoxScrollBars.None
+        newControl.ScrollBars = RichTextBoxScrollBars.None
 
-        newButton.BackColor = System.Drawing.Color.Red
-        sl.Add("BackColor", newButton.BackColor.ToArgb)
+        newControl.BackColor = System.Drawing.Color.Red
+        sl.Add("BackColor", newControl.BackColor.ToArgb)
 
-        newButton.ForeColor = System.Drawing.Color.Black
-        sl.Add("ForeColor", newButton.ForeColor.ToArgb)
+        newControl.ForeColor = System.Drawing.Color.Black
+        sl.Add("ForeColor", newControl.ForeColor.ToArgb)
 
         dnB = "Verdana"
         Dim gr As Integer = 12
-        newButton.Font = New Font(dnB, gr)
+        newControl.Font = New Font(dnB, gr)
         sl.Add("FontName", dnB)
         sl.Add("FontSize", gr)
 
-        newButton.Text = strID
-        sl.Add("Text", newButton.Text)
+        newControl.Text = strID
+        sl.Add("Text", newControl.Text)
 
         ' Recorded as a string, since this value is not taken from the control.
         Dim alignment As String = "Block"
         sl.Add("TextAlign", alignment)
 
-        newButton.Name = strID
+        newControl.Name = strID
         ' Same as the text box: keys do not change the recorded Text.
-        newButton.ReadOnly = True
+        newControl.ReadOnly = True
 
 
-        AddHandler newButton.MouseMove, AddressOf MouseMove
-        AddHandler newButton.MouseDown, AddressOf ContextMenue
-        AddHandler newButton.MouseClick, AddressOf myClickNewButton
-        AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseMove, AddressOf MouseMove
+        AddHandler newControl.MouseDown, AddressOf ContextMenue
+        AddHandler newControl.MouseClick, AddressOf myClickNewButton
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
 
         ' Den Button dem Panel hinzufügen
-        Form1.SplitContainer1.Panel2.Controls.Add(newButton)
-        newButton.BringToFront()
+        Form1.SplitContainer1.Panel2.Controls.Add(newControl)
+        newControl.BringToFront()
 
         ' Für jedes neue Element wird auch ein Label erzeugt, das die Koordinaten anzeigt 
         Dim newLabel As Label
-        newLabel = erzeugeKoorLabel(newButton)
+        newLabel = erzeugeKoorLabel(newControl)
         newLabel.Name = strID
         Form1.SplitContainer1.Panel2.Controls.Add(newLabel)
         newLabel.BringToFront()
 
-        Form1.ObjZO.Add(strID, newButton)
+        Form1.ObjZO.Add(strID, newControl)
         Form1.LabelZO.Add(strID, newLabel)
         If Form1.CheckBox3.Checked = False Then
             newLabel.Visible = False
         End If
-        Form1.newElement.Add(strID, newButton)
+        Form1.newElement.Add(strID, newControl)
         Form1.ElementStyle.Add(strID, sl)
 
     End Sub
