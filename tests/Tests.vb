@@ -1,5 +1,5 @@
 ''' <summary>
-''' One test a job of shared/jobs.md, in its order, then the rules and error paths they rest on.
+''' One test for each task the README lists, in its order, then the rules and error paths they rest on.
 ''' Harness runs them in this order on the program's Form1.
 ''' </summary>
 Public Class Tests
