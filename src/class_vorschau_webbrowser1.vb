@@ -143,11 +143,11 @@ Public Class class_vorschau_webbrowser1
                 Form1.ListBox1.Items.Add(ZO_HTML(s) & " " & getHexColor(Color.FromArgb(zoElement(s))))
                 arrayStyle.Add(ZO_HTML(s), getHexColor(Color.FromArgb(zoElement(s))))
             ElseIf s = "TextAlign" Then
-                ' These are ContentAlignment values of the middle row: 16 MiddleLeft, 32
-                ' MiddleCenter, 64 MiddleRight. Top and bottom alignments add no text-align.
-                If zoElement("TextAlign") = 16 Then arrayStyle.Add(ZO_HTML(s), "left")
-                If zoElement("TextAlign") = 32 Then arrayStyle.Add(ZO_HTML(s), "center")
-                If zoElement("TextAlign") = 64 Then arrayStyle.Add(ZO_HTML(s), "right")
+                ' Only the middle row of ContentAlignment is written. Top and bottom alignments
+                ' add no text-align.
+                If zoElement("TextAlign") = ContentAlignment.MiddleLeft Then arrayStyle.Add(ZO_HTML(s), "left")
+                If zoElement("TextAlign") = ContentAlignment.MiddleCenter Then arrayStyle.Add(ZO_HTML(s), "center")
+                If zoElement("TextAlign") = ContentAlignment.MiddleRight Then arrayStyle.Add(ZO_HTML(s), "right")
             ElseIf Form1.ZO_style.Contains(s) And s <> "Y" Then
                 Form1.ListBox1.Items.Add("hier " & ZO_HTML(s) & " " & Form1.ElementStyle(nameElement).item(s))
                 arrayStyle.Add(ZO_HTML(s), Form1.ElementStyle(nameElement).item(s))
@@ -209,9 +209,9 @@ Public Class class_vorschau_webbrowser1
                 Form1.ListBox1.Items.Add(ZO_HTML(s) & " " & getHexColor(Form1.ObjZO(nameElement).ForeColor))
                 arrayStyle.Add(ZO_HTML(s), getHexColor(Form1.ObjZO(nameElement).ForeColor))
             ElseIf s = "TextAlign" Then
-                If zoElement("TextAlign") = 16 Then arrayStyle.Add(ZO_HTML(s), "left")
-                If zoElement("TextAlign") = 32 Then arrayStyle.Add(ZO_HTML(s), "center")
-                If zoElement("TextAlign") = 64 Then arrayStyle.Add(ZO_HTML(s), "right")
+                If zoElement("TextAlign") = ContentAlignment.MiddleLeft Then arrayStyle.Add(ZO_HTML(s), "left")
+                If zoElement("TextAlign") = ContentAlignment.MiddleCenter Then arrayStyle.Add(ZO_HTML(s), "center")
+                If zoElement("TextAlign") = ContentAlignment.MiddleRight Then arrayStyle.Add(ZO_HTML(s), "right")
             ElseIf Form1.ZO_style.Contains(s) And s <> "Y" Then
                 Form1.ListBox1.Items.Add("hier " & ZO_HTML(s) & " " & Form1.ElementStyle(nameElement).item(s))
                 arrayStyle.Add(ZO_HTML(s), Form1.ElementStyle(nameElement).item(s))
@@ -260,10 +260,10 @@ Public Class class_vorschau_webbrowser1
                 Form1.ListBox1.Items.Add(ZO_HTML(s) & " " & getHexColor(Form1.ObjZO(nameElement).ForeColor))
                 arrayStyle.Add(ZO_HTML(s), getHexColor(Form1.ObjZO(nameElement).ForeColor))
             ElseIf s = "TextAlign" Then
-                ' A TextBox uses HorizontalAlignment: 0 Left, 1 Right, 2 Center.
-                If zoElement("TextAlign") = 0 Then arrayStyle.Add(ZO_HTML(s), "left")
-                If zoElement("TextAlign") = 2 Then arrayStyle.Add(ZO_HTML(s), "center")
-                If zoElement("TextAlign") = 1 Then arrayStyle.Add(ZO_HTML(s), "right")
+                ' A TextBox uses HorizontalAlignment.
+                If zoElement("TextAlign") = HorizontalAlignment.Left Then arrayStyle.Add(ZO_HTML(s), "left")
+                If zoElement("TextAlign") = HorizontalAlignment.Center Then arrayStyle.Add(ZO_HTML(s), "center")
+                If zoElement("TextAlign") = HorizontalAlignment.Right Then arrayStyle.Add(ZO_HTML(s), "right")
             ElseIf Form1.ZO_style.Contains(s) And s <> "Y" Then
                 Form1.ListBox1.Items.Add("hier " & ZO_HTML(s) & " " & Form1.ElementStyle(nameElement).item(s))
                 arrayStyle.Add(ZO_HTML(s), Form1.ElementStyle(nameElement).item(s))
