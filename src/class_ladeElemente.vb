@@ -41,8 +41,8 @@ Public Class class_ladeElemente
         Try
             Dim objTemp As New Button
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
-            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
-            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
+            AddHandler objTemp.MouseClick, AddressOf myClickNewElement
+            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewElement
             erzeigeElement(objTemp)
         Catch ex As Exception
             MsgBox("f Label " & ex.Message)
@@ -52,8 +52,8 @@ Public Class class_ladeElemente
         Try
             Dim objTemp As New Label
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
-            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
-            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
+            AddHandler objTemp.MouseClick, AddressOf myClickNewElement
+            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewElement
             erzeigeElement(objTemp)
         Catch ex As Exception
             MsgBox("f Label " & ex.Message)
@@ -65,8 +65,8 @@ Public Class class_ladeElemente
         Try
             Dim objTemp As New TextBox
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
-            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
-            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
+            AddHandler objTemp.MouseClick, AddressOf myClickNewElement
+            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewElement
             erzeigeElement(objTemp)
         Catch ex As Exception
             MsgBox("f Textbox " & ex.Message)
@@ -76,8 +76,8 @@ Public Class class_ladeElemente
         Try
             Dim objTemp As New ComboBox
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
-            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
-            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
+            AddHandler objTemp.MouseClick, AddressOf myClickNewElement
+            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewElement
             erzeigeElement(objTemp)
         Catch ex As Exception
             MsgBox("f Textbox " & ex.Message)
@@ -88,8 +88,8 @@ Public Class class_ladeElemente
             Dim objTemp As New RichTextBox
             objTemp.ScrollBars = RichTextBoxScrollBars.None
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
-            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
-            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
+            AddHandler objTemp.MouseClick, AddressOf myClickNewElement
+            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewElement
             erzeigeElement(objTemp)
         Catch ex As Exception
             MsgBox("f RichTextBox " & ex.Message)
@@ -99,8 +99,8 @@ Public Class class_ladeElemente
         Try
             Dim objTemp As New RadioButton
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
-            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
-            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
+            AddHandler objTemp.MouseClick, AddressOf myClickNewElement
+            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewElement
             erzeigeElement(objTemp)
         Catch ex As Exception
             MsgBox("f RichTextBox " & ex.Message)
@@ -110,8 +110,8 @@ Public Class class_ladeElemente
         Try
             Dim objTemp As New CheckBox
             AddHandler objTemp.MouseDown, AddressOf ContextMenue
-            AddHandler objTemp.MouseClick, AddressOf myClickNewButton
-            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewButton
+            AddHandler objTemp.MouseClick, AddressOf myClickNewElement
+            AddHandler objTemp.KeyDown, AddressOf myKeyDownNewElement
             erzeigeElement(objTemp)
         Catch ex As Exception
             MsgBox("f CheckBox " & ex.Message)
@@ -255,8 +255,8 @@ Public Class class_ladeElemente
 
             ablage.Name = name
             AddHandler ablage.MouseDown, AddressOf ContextMenue
-            AddHandler ablage.MouseClick, AddressOf myClickNewButton
-            AddHandler ablage.KeyDown, AddressOf myKeyDownNewButton
+            AddHandler ablage.MouseClick, AddressOf myClickNewElement
+            AddHandler ablage.KeyDown, AddressOf myKeyDownNewElement
 
             Form1.SplitContainer1.Panel2.Controls.Add(ablage)
 
@@ -280,11 +280,11 @@ Public Class class_ladeElemente
 
 #End Region
 
-    Sub myClickNewButton(ByVal system As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Sub myClickNewElement(ByVal system As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If e.Button = MouseButtons.Left Then Form1.click_Event(system, e) 'New Events Special Method
 
     End Sub
-    Public Sub myKeyDownNewButton(ByVal system As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Public Sub myKeyDownNewElement(ByVal system As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Form1.key_Event(system, e) 'New Events Special Method
     End Sub
 

@@ -89,8 +89,8 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newButton.MouseDown, AddressOf ContextMenue
-        AddHandler newButton.MouseClick, AddressOf myClickNewButton
-        AddHandler newButton.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newButton.MouseClick, AddressOf myClickNewElement
+        AddHandler newButton.KeyDown, AddressOf myKeyDownNewElement
 
         ' Den Button dem Panel hinzufügen
         Form1.SplitContainer1.Panel2.Controls.Add(newButton)
@@ -162,8 +162,8 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newControl.MouseDown, AddressOf ContextMenue
-        AddHandler newControl.MouseClick, AddressOf myClickNewButton
-        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseClick, AddressOf myClickNewElement
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewElement
 
         ' Den Button dem Panel hinzufügen
         Form1.SplitContainer1.Panel2.Controls.Add(newControl)
@@ -227,13 +227,13 @@ Public Class class_newElement : Implements IDisposable
 
         newControl.Name = strID
         ' Keeps typing from changing Text, which is already recorded in sl. KeyDown still reaches
-        ' myKeyDownNewButton.
+        ' myKeyDownNewElement.
         newControl.ReadOnly = True
 
 
         AddHandler newControl.MouseDown, AddressOf ContextMenue
-        AddHandler newControl.MouseClick, AddressOf myClickNewButton
-        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseClick, AddressOf myClickNewElement
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewElement
 
         ' Den Button dem Panel hinzufügen
         Form1.SplitContainer1.Panel2.Controls.Add(newControl)
@@ -299,8 +299,8 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newControl.MouseDown, AddressOf ContextMenue
-        AddHandler newControl.MouseClick, AddressOf myClickNewButton
-        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseClick, AddressOf myClickNewElement
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewElement
 
         ' Den Button dem Panel hinzufügen
         Form1.SplitContainer1.Panel2.Controls.Add(newControl)
@@ -353,8 +353,8 @@ Public Class class_newElement : Implements IDisposable
         sl.Add("Image", "")
 
         AddHandler newControl.MouseDown, AddressOf ContextMenue
-        AddHandler newControl.MouseClick, AddressOf myClickNewButton
-        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseClick, AddressOf myClickNewElement
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewElement
 
         ' Den Button dem Panel hinzufügen
         Form1.SplitContainer1.Panel2.Controls.Add(newControl)
@@ -425,8 +425,8 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newControl.MouseDown, AddressOf ContextMenue
-        AddHandler newControl.MouseClick, AddressOf myClickNewButton
-        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseClick, AddressOf myClickNewElement
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewElement
 
         ' Den Button dem Panel hinzufügen
         Form1.SplitContainer1.Panel2.Controls.Add(newControl)
@@ -497,8 +497,8 @@ Public Class class_newElement : Implements IDisposable
 
 
         AddHandler newControl.MouseDown, AddressOf ContextMenue
-        AddHandler newControl.MouseClick, AddressOf myClickNewButton
-        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseClick, AddressOf myClickNewElement
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewElement
 
         ' Den Button dem Panel hinzufügen
         Form1.SplitContainer1.Panel2.Controls.Add(newControl)
@@ -571,8 +571,8 @@ Public Class class_newElement : Implements IDisposable
 
         AddHandler newControl.MouseMove, AddressOf MouseMove
         AddHandler newControl.MouseDown, AddressOf ContextMenue
-        AddHandler newControl.MouseClick, AddressOf myClickNewButton
-        AddHandler newControl.KeyDown, AddressOf myKeyDownNewButton
+        AddHandler newControl.MouseClick, AddressOf myClickNewElement
+        AddHandler newControl.KeyDown, AddressOf myKeyDownNewElement
 
         ' Den Button dem Panel hinzufügen
         Form1.SplitContainer1.Panel2.Controls.Add(newControl)
@@ -598,7 +598,7 @@ Public Class class_newElement : Implements IDisposable
     Public Sub MouseMove(ByVal system As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
     End Sub
 
-    Public Sub myClickNewButton(ByVal system As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Sub myClickNewElement(ByVal system As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If e.Button = MouseButtons.Left Then Form1.click_Event(system, e)
 
     End Sub
@@ -611,7 +611,7 @@ Public Class class_newElement : Implements IDisposable
     ''' <summary>
     ''' All key handling for placed elements is done in Form1.key_Event.
     ''' </summary>
-    Public Sub myKeyDownNewButton(ByVal system As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Public Sub myKeyDownNewElement(ByVal system As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Form1.key_Event(system, e)
 
     End Sub
